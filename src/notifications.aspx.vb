@@ -38,7 +38,7 @@ Public Class preferences_notifications
         Dim row As GridDataItem = CType(e.Item.NamingContainer, GridDataItem)
         Dim data As DataSet = LoadNotifications()
         Dim category As DataRow = data.Tables("Notification").Rows.Cast(Of DataRow)().First(Function(notification) notification("Category").Equals(row.GetDataKeyValue("Category")))
-        SetEnabled(category, row.GetDataKeyValue("NotificationID").Equals("0") = False)
+        SetEnabled(category, CStr(row.GetDataKeyValue("NotificationID")) <> "0")
         SaveNotifications(data)
     End Sub
 
@@ -62,7 +62,7 @@ Public Class preferences_notifications
     Private Sub SetEnabled(category As DataRow, enabled As Boolean)
         If enabled Then
             category("NotificationID") = "0"
-        ElseIf category("NotificationID").Equals("0") Then
+        ElseIf CStr(category("NotificationID")) = "0" Then
             category("NotificationID") = CStr(category.Table.Rows.Cast(Of DataRow)().Max(Function(notification) CInt(notification("NotificationID"))) + 1)
         End If
     End Sub

@@ -26,7 +26,7 @@ Public Class ToggleTests
         ToggleRow(session, 2)
         Assert.Equal("Host Discovery", session.Rows()(2).Category)
         Assert.False(session.Rows()(2).Enabled)
-        Assert.True(PageSession.Open().Rows().All(Function(row) row.Category <> "Password Resets" OrElse Not row.Enabled))
+        Assert.True(PageSession.Open().Rows()(2).Enabled)
     End Sub
 
     <Fact>

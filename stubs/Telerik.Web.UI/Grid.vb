@@ -8,7 +8,7 @@ Namespace Telerik.Web.UI
 
     ''' <summary>
     ''' A header row whose sortable headers post back, a filter row with a text box for each
-    ''' column that allows filtering, one item per row of the current page built from the
+    ''' column that allows filtering, posted when it is changed, one item per row of the current page built from the
     ''' columns' templates, and a pager. The grid binds through NeedDataSource on every request,
     ''' so its items and the controls in them are there when postback events are raised.
     ''' </summary>
@@ -136,6 +136,7 @@ Namespace Telerik.Web.UI
                     If column.AllowFiltering Then
                         writer.AddAttribute(HtmlTextWriterAttribute.Name, FilterBoxName(column))
                         writer.AddAttribute(HtmlTextWriterAttribute.Value, column.CurrentFilterValue)
+                        writer.AddAttribute(HtmlTextWriterAttribute.Onchange, "this.form.submit();")
                         writer.AddStyleAttribute(HtmlTextWriterStyle.Width, column.FilterControlWidth.ToString())
                         writer.RenderBeginTag(HtmlTextWriterTag.Input)
                         writer.RenderEndTag()

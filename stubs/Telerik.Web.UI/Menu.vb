@@ -1,6 +1,6 @@
 ' Stand-in for Telerik UI for ASP.NET AJAX (Telerik.Web.UI.dll), which no package registry serves:
-' the menu, rendered as nested lists whose items post back as plain links. Opening on click,
-' hover images and animations are client behaviour and are not rebuilt.
+' the menu, rendered as nested lists whose items post back as plain links. Hover images and
+' animations are client behaviour and are not rebuilt.
 Namespace Telerik.Web.UI
 
     Public Class RadMenu
@@ -42,13 +42,15 @@ Namespace Telerik.Web.UI
         ''' <summary>
         ''' Writes one level of items. An item that posts back is a link whose argument is its
         ''' index path, such as "0:0"; the client function named by OnClientItemClicking can
-        ''' cancel it by returning false.
+        ''' cancel it by returning false. With ClickToOpen an item with child items can take the
+        ''' focus, so that a click opens them through the page's style.
         ''' </summary>
         Private Sub RenderItems(writer As HtmlTextWriter, items As RadMenuItemCollection, path As String)
             writer.RenderBeginTag(HtmlTextWriterTag.Ul)
             For index As Integer = 0 To items.Count - 1
                 Dim item As RadMenuItem = CType(items(index), RadMenuItem)
                 item.Attributes.AddAttributes(writer)
+                If ClickToOpen AndAlso item.Items.Count > 0 Then writer.AddAttribute(HtmlTextWriterAttribute.Tabindex, "0")
                 writer.RenderBeginTag(HtmlTextWriterTag.Li)
                 If item.PostBack Then
                     writer.AddAttribute(HtmlTextWriterAttribute.Href, Page.ClientScript.GetPostBackClientHyperlink(Me, path & index))
