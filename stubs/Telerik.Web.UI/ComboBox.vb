@@ -63,7 +63,7 @@ Namespace Telerik.Web.UI
         End Function
 
         Public Sub RaisePostDataChangedEvent() Implements IPostBackDataHandler.RaisePostDataChangedEvent
-            RaiseEvent SelectedIndexChanged(Me, New RadComboBoxSelectedIndexChangedEventArgs(Items(SelectedIndex).Text, Items(SelectedIndex).Value))
+            RaiseEvent SelectedIndexChanged(Me, New RadComboBoxSelectedIndexChangedEventArgs(Items(SelectedIndex).Value))
         End Sub
     End Class
 
@@ -82,11 +82,9 @@ Namespace Telerik.Web.UI
     Public Class RadComboBoxSelectedIndexChangedEventArgs
         Inherits EventArgs
 
-        Public ReadOnly Property Text As String
         Public ReadOnly Property Value As String
 
-        Public Sub New(text As String, value As String)
-            Me.Text = text
+        Public Sub New(value As String)
             Me.Value = value
         End Sub
     End Class
