@@ -334,13 +334,9 @@ Namespace ASP
             ctrl.AllowFiltering = False
             ctrl.HeaderStyle.HorizontalAlign = HorizontalAlign.Center
             ctrl.ItemStyle.HorizontalAlign = HorizontalAlign.Left
-            Dim headerStyle As TableItemStyle = ctrl.HeaderStyle
             ' Header and cells are both fixed at 60 pixels so the icon column keeps its width.
-            Dim width As Unit = New Unit(60.0R, UnitType.Pixel)
-            headerStyle.Width = width
-            Dim itemStyle As TableItemStyle = ctrl.ItemStyle
-            width = New Unit(60.0R, UnitType.Pixel)
-            itemStyle.Width = width
+            ctrl.HeaderStyle.Width = New Unit(60.0R, UnitType.Pixel)
+            ctrl.ItemStyle.Width = New Unit(60.0R, UnitType.Pixel)
             Return ctrl
         End Function
 
@@ -384,10 +380,8 @@ Namespace ASP
             ctrl.DataField = "Category"
             ctrl.SortExpression = "Category"
             ctrl.HeaderText = "Category"
-            Dim column As GridTemplateColumn = ctrl
-            Dim width As Unit = New Unit(200.0R, UnitType.Pixel)
             ' Sets the width of the filter box above this column to 200 pixels.
-            column.FilterControlWidth = width
+            ctrl.FilterControlWidth = New Unit(200.0R, UnitType.Pixel)
             ctrl.HeaderStyle.HorizontalAlign = HorizontalAlign.Left
             ctrl.ItemStyle.HorizontalAlign = HorizontalAlign.Left
             Me.__BuildControl__control22(ctrl.ItemStyle)
@@ -430,9 +424,7 @@ Namespace ASP
             ctrl.UniqueName = "Description2"
             ctrl.SortExpression = "Description2"
             ctrl.HeaderText = "Description"
-            Dim column As GridTemplateColumn = ctrl
-            Dim width As Unit = New Unit(200.0R, UnitType.Pixel)
-            column.FilterControlWidth = width
+            ctrl.FilterControlWidth = New Unit(200.0R, UnitType.Pixel)
             ' A String data type makes the column's filter menu offer text comparisons.
             ctrl.DataType = GetType(String)
             Me.__BuildControl__control26(ctrl.ItemStyle)
@@ -445,9 +437,7 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.ApplyStyleSheetSkin(Me)
             ctrl.ID = "EnabledImage"
-            Dim image As System.Web.UI.WebControls.Image = ctrl
-            Dim borderWidth As Unit = New Unit(0.0R, UnitType.Pixel)
-            image.BorderWidth = borderWidth
+            ctrl.BorderWidth = New Unit(0.0R, UnitType.Pixel)
             CType(ctrl, IAttributeAccessor).SetAttribute("Style", "vertical-align: middle;")
             AddHandler ctrl.DataBinding, AddressOf Me.__DataBinding__control29
             Return ctrl
@@ -749,9 +739,7 @@ Namespace ASP
             ctrl.ApplyStyleSheetSkin(Me)
             ctrl.ID = "GridActionsComboBox"
             ctrl.Skin = "Metro"
-            Dim comboBox As RadComboBox = ctrl
-            Dim width As Unit = New Unit(160.0R, UnitType.Pixel)
-            comboBox.Width = width
+            ctrl.Width = New Unit(160.0R, UnitType.Pixel)
             ' Picking an item posts back at once. The client handler GridActionsIndexChanging runs
             ' first and can cancel the change.
             ctrl.AutoPostBack = True
@@ -783,7 +771,6 @@ Namespace ASP
             Me.MainPanel = ctrl
             ctrl.ApplyStyleSheetSkin(Me)
             ctrl.ID = "MainPanel"
-            Dim widthPanel As RadAjaxPanel = ctrl
             Dim titleImage As System.Web.UI.WebControls.Image
             Dim alert As HtmlGenericControl
             Dim grid As RadGrid
@@ -791,12 +778,9 @@ Namespace ASP
             Dim disableButton As LinkButton
             Dim gridActionsDiv As HtmlGenericControl
             Dim parser As IParserAccessor
-            Dim size As Unit = New Unit(100.0R, UnitType.Percentage)
             ' The panel takes 100 percent of the available width and height.
-            widthPanel.Width = size
-            Dim heightPanel As RadAjaxPanel = ctrl
-            size = New Unit(100.0R, UnitType.Percentage)
-            heightPanel.Height = size
+            ctrl.Width = New Unit(100.0R, UnitType.Percentage)
+            ctrl.Height = New Unit(100.0R, UnitType.Percentage)
             ctrl.CssClass = "mainPanel"
             parser = CType(ctrl, IParserAccessor)
             ' Static wrapper markup opens here, and its closing tags come after the grid actions
