@@ -31,14 +31,9 @@ Namespace ASP
             Me.AppRelativeVirtualPath = "~/preferences/notifications.aspx"
             If Not __initialized Then
                 __stringResource = Me.ReadStringResource()
-                ' A VB array bound of 1 gives two slots, index 0 and index 1, one for each file
-                ' below.
-                Dim dependencies As String() = New String(1) {}
-                dependencies(0) = "~/preferences/notifications.aspx"
-                dependencies(1) = "~/preferences/notifications.aspx.vb"
                 ' Edits to either file invalidate the built page type, so the next request picks
                 ' up the change.
-                __fileDependencies = Me.GetWrappedFileDependencies(dependencies)
+                __fileDependencies = Me.GetWrappedFileDependencies(New String() {"~/preferences/notifications.aspx", "~/preferences/notifications.aspx.vb"})
                 __initialized = True
             End If
         End Sub
@@ -500,20 +495,12 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control10(ByVal __ctrl As GridTableView)
-            Dim tableView As GridTableView = __ctrl
             ' Both keys are kept for every row. The server and client-side script can identify a
             ' notification by its ID together with its category.
-            Dim keyNames As String() = New String(1) {}
-            keyNames(0) = "NotificationID"
-            keyNames(1) = "Category"
-            tableView.DataKeyNames = keyNames
-            Dim clientTableView As GridTableView = __ctrl
-            keyNames = New String(1) {}
-            keyNames(0) = "NotificationID"
-            keyNames(1) = "Category"
+            __ctrl.DataKeyNames = New String() {"NotificationID", "Category"}
             ' Same keys as DataKeyNames, exposed to client script so the row menu handler can read
             ' them without a postback.
-            clientTableView.ClientDataKeyNames = keyNames
+            __ctrl.ClientDataKeyNames = New String() {"NotificationID", "Category"}
             __ctrl.PagerStyle.Mode = GridPagerMode.Advanced
             Me.__BuildControl__control11(__ctrl.Columns)
         End Sub
