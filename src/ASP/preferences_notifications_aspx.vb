@@ -125,8 +125,8 @@ Namespace ASP
             Dim menuLink As HtmlLink
             Dim title As HtmlTitle
             Dim headLiteral As Literal
-            Dim codeBlock As RadCodeBlock
-            Dim radCodeBlock As RadCodeBlock
+            Dim styleBlock As RadCodeBlock
+            Dim scriptBlock As RadCodeBlock
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
             parser.AddParsedSubObject(stylesheetLink)
             menuLink = Me.__BuildControl__control3()
@@ -138,10 +138,10 @@ Namespace ASP
             parser.AddParsedSubObject(title)
             headLiteral = Me.__BuildControllitHead()
             parser.AddParsedSubObject(headLiteral)
-            codeBlock = Me.__BuildControl__control5()
-            parser.AddParsedSubObject(codeBlock)
-            radCodeBlock = Me.__BuildControlRadCodeBlock1()
-            parser.AddParsedSubObject(radCodeBlock)
+            styleBlock = Me.__BuildControl__control5()
+            parser.AddParsedSubObject(styleBlock)
+            scriptBlock = Me.__BuildControlRadCodeBlock1()
+            parser.AddParsedSubObject(scriptBlock)
             Return ctrl
         End Function
 
@@ -701,8 +701,8 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control37(ByVal __ctrl As RadComboBoxItemCollection)
-            Dim headerItem As RadComboBoxItem = Me.__BuildControl__control38()
-            __ctrl.Add(headerItem)
+            Dim promptItem As RadComboBoxItem = Me.__BuildControl__control38()
+            __ctrl.Add(promptItem)
             Dim saveItem As RadComboBoxItem = Me.__BuildControl__control39()
             __ctrl.Add(saveItem)
             Dim reset10Item As RadComboBoxItem = Me.__BuildControl__control40()
