@@ -8,9 +8,10 @@ Namespace Telerik.Web.UI
 
     ''' <summary>
     ''' A header row whose sortable headers post back, a filter row with a text box for each
-    ''' column that allows filtering, posted when it is changed, one item per row of the current page built from the
-    ''' columns' templates, and a pager. The grid binds through NeedDataSource on every request,
-    ''' so its items and the controls in them are there when postback events are raised.
+    ''' column that allows filtering, posted when it is changed, one item per row of the current
+    ''' page built from the columns' templates, and a pager. The grid binds through NeedDataSource
+    ''' on every request, so its items and the controls in them are there when postback events
+    ''' are raised.
     ''' </summary>
     Public Class RadGrid
         Inherits WebControl
